@@ -475,6 +475,7 @@ Partial Public Class Form1
         Me.BoardBox.Size = New System.Drawing.Size(100, 96)
         Me.BoardBox.TabIndex = 13
         Me.BoardBox.Text = ""
+        Me.BoardBox.WordWrap = False
         '
         'ToolTip1
         '
