@@ -1004,6 +1004,10 @@ Public Class Form1
             Next
         Loop Until CheckSolution()
 
+        EnableAllCells()
+
+        MsgBox("Solver Iterations: " & Iterations)
+
     End Sub
 
     Public Sub RAVB3x3SiROAlgorithm()
