@@ -532,9 +532,11 @@ Public Class Form1
     ''' Builds the save text. Each row holds nine pairs: a digit or "?", then "r" for a clue or "w"
     ''' for a writeable cell. Example: "5r?w3r..." followed by a line break. The tick counter comes
     ''' last. Every cell is exactly two characters so MenuOpen_Click can read fixed positions.
+    ''' While the game is paused, the digits kept in Memory are written and the board stays blank.
     ''' </summary>
     Private Sub FillBoardBoxWithGameData()
 
+        If MenuPause.Text = "Resume" Then ShowAllMemoryText()
         BoardBox.Text = "" 'clear board and save
 
         For R As Integer = 0 To 8
@@ -568,13 +570,14 @@ Public Class Form1
         Next
 
         BoardBox.Text &= Seconds.ToString
+        If MenuPause.Text = "Resume" Then HideAllText()
 
     End Sub
 
     Private Sub MenuSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuSave.Click, ButtonSave.Click
 
         ' The timer is stopped while the dialog is open so that time is not counted. It restarts
-        ' afterward even if the user cancels.
+        ' afterward even if the user cancels, unless the game is paused.
         Timer.Enabled = False
         FillBoardBoxWithGameData()
         If Not FileName = "" Then
@@ -587,7 +590,7 @@ Public Class Form1
         Else
             'user cancelled
         End If
-        Timer.Enabled = True
+        Timer.Enabled = MenuPause.Text = "Pause"
 
     End Sub
 
@@ -606,7 +609,7 @@ Public Class Form1
         Else
             'user cancelled
         End If
-        Timer.Enabled = True
+        Timer.Enabled = MenuPause.Text = "Pause"
 
     End Sub
 
@@ -619,10 +622,18 @@ Public Class Form1
         Dim BoardText As String
 
         If DialogOpen.ShowDialog = Windows.Forms.DialogResult.OK Then
-            FileName = DialogOpen.FileName
-            BoardBox.LoadFile(FileName, RichTextBoxStreamType.PlainText)
+            BoardBox.LoadFile(DialogOpen.FileName, RichTextBoxStreamType.PlainText)
 
             BoardText = BoardBox.Text
+            ' A file without the nine rows of nine pairs and the tick counter that
+            ' FillBoardBoxWithGameData writes is refused before any cell changes.
+            If Not (BoardText Like Replace(Space(9), " ", Replace(Space(9), " ", "[1-9?][rw]") & "?") & "*" _
+                    AndAlso IsNumeric(BoardText.Substring(171))) Then
+                MsgBox(DialogOpen.FileName & " is not a saved game!")
+                Timer.Enabled = MenuPause.Text = "Pause"
+                Exit Sub
+            End If
+            FileName = DialogOpen.FileName
 
             For R As Integer = 0 To 8
                 For C As Integer = 0 To 8
@@ -645,14 +656,13 @@ Public Class Form1
             Next
 
             Timer.Enabled = True
-            ' Everything after the ninth row is taken as the tick counter. If that tail is missing
-            ' or not a number, CInt throws.
+            ' Everything after the ninth row is the tick counter.
             Seconds = CInt(BoardText.Substring(Index))
             MenuPause.Text = "Pause"
         Else
             'user cancelled
         End If
-        Timer.Enabled = True
+        Timer.Enabled = MenuPause.Text = "Pause"
     End Sub
 
     Private Sub MenuLevel_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
@@ -944,14 +954,12 @@ Public Class Form1
 
         Timer.Enabled = False
         If DialogExport.ShowDialog = Windows.Forms.DialogResult.OK Then
-            ' Export also replaces FileName, so a later Save writes to this path.
-            FileName = DialogExport.FileName
             BoardBox.Text = HtmlCode
-            BoardBox.SaveFile(FileName, RichTextBoxStreamType.PlainText)
+            BoardBox.SaveFile(DialogExport.FileName, RichTextBoxStreamType.PlainText)
         Else
             'user cancelled
         End If
-        Timer.Enabled = True
+        Timer.Enabled = MenuPause.Text = "Pause"
 
     End Sub
 
@@ -981,11 +989,11 @@ Public Class Form1
 
     Public Sub RandomAnyValuesAlgorithm()
 
-        ' Turns off the cross-thread check so this worker thread can write to the cell controls
-        ' directly.
+        ' Turns off the cross-thread check so this worker thread can read the cell controls
+        ' directly. It writes to them, and shows its message, through Invoke on the UI thread.
         CheckForIllegalCrossThreadCalls = False
 
-        DisEnableAllCells()
+        Invoke(New MethodInvoker(AddressOf DisEnableAllCells))
         Dim RandomNumber As Random = New Random
         Iterations = 0
 
@@ -997,16 +1005,16 @@ Public Class Form1
                     For Column As Integer = 0 To 2
                         'see if the cell is writeable and write none session
                         If Not Square(S, Row, Column).ReadOnly Then _
-                            Square(S, Row, Column).Text = RandomNumber.Next(1, 10)
+                            Invoke(New Action(Of Sudokin, Integer)(Sub(Target, Digit) Target.Text = Digit), Square(S, Row, Column), RandomNumber.Next(1, 10))
                         Iterations += 1
                     Next
                 Next
             Next
         Loop Until CheckSolution()
 
-        EnableAllCells()
+        Invoke(New MethodInvoker(AddressOf EnableAllCells))
 
-        MsgBox("Solver Iterations: " & Iterations)
+        Invoke(New MethodInvoker(Sub() MsgBox("Solver Iterations: " & Iterations)))
 
     End Sub
 
@@ -1019,7 +1027,7 @@ Public Class Form1
 
         CheckForIllegalCrossThreadCalls = False
 
-        DisEnableAllCells()
+        Invoke(New MethodInvoker(AddressOf DisEnableAllCells))
         Iterations = 0
         Dim RandomNumber As Random = New Random()
 
@@ -1041,7 +1049,7 @@ Public Class Form1
                 RandomSquareArray(RandomSquare) = C
             Next
             'clear all writeable cells
-            ClearAllWriteable()
+            Invoke(New MethodInvoker(AddressOf ClearAllWriteable))
 
             For S As Integer = 0 To 8
                 For Row As Integer = 0 To 2
@@ -1070,7 +1078,7 @@ Public Class Form1
                                 'test if a free value exist; else get another number.
                             Loop Until FreeValues.IndexOf(C.ToString) <> -1
                             ' The integer is written as text through implicit conversion.
-                            Square(RandomSquareArray(S), Row, Column).Text = C
+                            Invoke(New Action(Of Sudokin, Integer)(Sub(Target, Digit) Target.Text = Digit), Square(RandomSquareArray(S), Row, Column), C)
                         End If
                         Iterations += 1
                     Next
@@ -1081,9 +1089,9 @@ Outside:
             'until random numbers fills board and validates
         Loop Until CheckSolution()
 
-        EnableAllCells()
+        Invoke(New MethodInvoker(AddressOf EnableAllCells))
 
-        MsgBox("Solver Iterations: " & Iterations)
+        Invoke(New MethodInvoker(Sub() MsgBox("Solver Iterations: " & Iterations)))
 
     End Sub
 
@@ -1093,14 +1101,14 @@ Outside:
         Dim C As Integer
 
         CheckForIllegalCrossThreadCalls = False
-        DisEnableAllCells()
+        Invoke(New MethodInvoker(AddressOf DisEnableAllCells))
         Iterations = 0
         Dim randomNumber As Random = New Random()
 
         Do
 
             'clear all writeable cells
-            ClearAllWriteable()
+            Invoke(New MethodInvoker(AddressOf ClearAllWriteable))
 
 
             For S As Integer = 0 To 8
@@ -1128,7 +1136,7 @@ Outside:
                                 C = randomNumber.Next(1, 10)
                                 'test if a free value exist; else get another number.
                             Loop Until FreeValues.IndexOf(C.ToString) <> -1
-                            Square(S, Row, Column).Text = C
+                            Invoke(New Action(Of Sudokin, Integer)(Sub(Target, Digit) Target.Text = Digit), Square(S, Row, Column), C)
                         End If
 
                         Iterations += 1
@@ -1142,9 +1150,9 @@ Outside:
 Outside:
         Loop Until CheckSolution()
 
-        EnableAllCells()
+        Invoke(New MethodInvoker(AddressOf EnableAllCells))
 
-        MsgBox("Solver Iterations: " & Iterations)
+        Invoke(New MethodInvoker(Sub() MsgBox("Solver Iterations: " & Iterations)))
 
     End Sub
 
@@ -1175,15 +1183,16 @@ Outside:
 
     Private Sub MenuRandomAnyValues_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuSolveRAnyV.Click
 
-        ' The solver runs off the UI thread so the form keeps responding. Thready keeps only the
-        ' latest solver, and that is the one Abort and Dispose reach.
+        ' The solver runs off the UI thread so the form keeps responding. A new solver aborts the
+        ' one before it, so Thready holds the only one that runs, and Abort and Dispose reach it.
+        If Not Thready Is Nothing Then Thready.Abort()
         Thready = New Threading.Thread(AddressOf RandomAnyValuesAlgorithm)
         Thready.Start()
     End Sub
 
     Private Sub MenuAbort_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuAbort.Click
         'on solver procedures abort...
-        Thready.Abort()
+        If Not Thready Is Nothing Then Thready.Abort()
         EnableAllCells()
         MsgBox("Solver Iterations: " & Iterations)
 
@@ -1191,11 +1200,13 @@ Outside:
 
     Private Sub MenuSolverRAVB3x3SiRO_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuSolverRAVB3x3SiRO.Click
 
+        If Not Thready Is Nothing Then Thready.Abort()
         Thready = New Threading.Thread(AddressOf RAVB3x3SiROAlgorithm)
         Thready.Start()
     End Sub
     Private Sub MenuSolverRAVB3x3SiSO_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuSolverRAVB3x3SiSO.Click
 
+        If Not Thready Is Nothing Then Thready.Abort()
         Thready = New Threading.Thread(AddressOf RAVB3x3SiSOAlgorithm)
         Thready.Start()
     End Sub

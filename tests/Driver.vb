@@ -28,8 +28,7 @@ Module Driver
     ''' Runs the step, answers every modal window it opens and returns what each said: a message
     ''' box's text, else the window's title. Waits up to 60 s for Count windows to be answered and
     ''' closed, so that a solver on its worker thread can finish. The watch runs on a thread of its
-    ''' own and this thread does not pump Form1's messages meanwhile: Form1 repaints no cell that a
-    ''' solver is writing.
+    ''' own while this thread pumps Form1's messages.
     ''' </summary>
     Function Answered(ByVal StepToRun As Action, Optional ByVal Count As Integer = 1) As List(Of String)
         Dim Said As New List(Of String)
@@ -68,7 +67,7 @@ Module Driver
             SyncLock Seen
                 If Said.Count >= Count AndAlso Not Seen.Keys.Any(Function(W) W.Visible) Then Exit Do
             End SyncLock
-            Threading.Thread.Sleep(10)
+            Pump(10)
         Loop
         Done = True
         Watch.Join()
@@ -84,6 +83,18 @@ Module Driver
         IO.File.WriteAllText(Path, Regex.Replace(Grid, "\d", "$0r").Replace(".", "?w") & Count)
         Game.DialogOpen.FileName = Path
         Answered(AddressOf Game.MenuOpen.PerformClick)
+    End Sub
+
+    ''' <summary>
+    ''' Handles Form1's messages for a while, as its message loop does: a solver writes its cells
+    ''' through them.
+    ''' </summary>
+    Sub Pump(ByVal Milliseconds As Integer)
+        Dim Deadline As Date = Now.AddMilliseconds(Milliseconds)
+        Do
+            Application.DoEvents()
+            Threading.Thread.Sleep(5)
+        Loop While Now < Deadline
     End Sub
 
     Function Cells(ByVal Game As Form1) As Form1.Sudokin(,)

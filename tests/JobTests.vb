@@ -102,8 +102,11 @@ Public Class JobTests
 
         Dim Writeable As Form1.Sudokin = Cells(Game).Cast(Of Form1.Sudokin).First(Function(Cell) Not Cell.ReadOnly)
         Writeable.Text = Writeable.Value.ToString
+        Game.MenuPause.PerformClick()
         Assert.Empty(Answered(AddressOf Game.ButtonSave.PerformClick, 0))
         Assert.Contains(Writeable.Value & "w", IO.File.ReadAllText(Path))
+        Assert.Equal(81, Blanks(Game))
+        Assert.False(Game.Timer.Enabled)
     End Sub
 
     <Fact>
@@ -118,6 +121,13 @@ Public Class JobTests
         Assert.Equal({"Open"}, Answered(AddressOf Game.ButtonOpen.PerformClick))
         Assert.Equal(Before, Shown(Game))
         Assert.Equal(Clues, String.Concat(From Cell As Form1.Sudokin In Cells(Game) Select Cell.ReadOnly))
+
+        Dim Cut As String = TempFile(".sdu")
+        IO.File.WriteAllText(Cut, IO.File.ReadAllText(Game.DialogSave.FileName).Substring(0, 100))
+        Game.DialogOpen.FileName = Cut
+        Assert.Equal({"Open", Cut & " is not a saved game!"}, Answered(AddressOf Game.MenuOpen.PerformClick, 2))
+        Assert.Equal(Before, Shown(Game))
+        Assert.Equal(Game.DialogSave.FileName, PrivateField(Game, "FileName"))
     End Sub
 
     <Fact>
@@ -231,6 +241,11 @@ Public Class JobTests
 
     <Fact>
     Public Sub SolversFillTheWriteableCellsToAValidBoard()
+        Dim OffThread As Boolean = False
+        For Each Cell As Form1.Sudokin In Cells(Game)
+            AddHandler Cell.TextChanged, Sub() OffThread = OffThread Or Game.InvokeRequired
+            AddHandler Cell.EnabledChanged, Sub() OffThread = OffThread Or Game.InvokeRequired
+        Next
         For Each Solver As MenuItem In {Game.MenuSolverRAVB3x3SiRO, Game.MenuSolverRAVB3x3SiSO, Game.MenuSolveRAnyV}
             If Solver Is Game.MenuSolveRAnyV Then
                 OpenGame(Game, ".." & DefaultGrid.Substring(2), 0)
@@ -244,16 +259,21 @@ Public Class JobTests
             Assert.Matches(Clues, Shown(Game))
             Assert.All(Cells(Game).Cast(Of Form1.Sudokin), Sub(Cell) Assert.True(Cell.Enabled))
         Next
+        Assert.False(OffThread)
     End Sub
 
     <Fact>
     Public Sub AbortStopsARunningSolver()
+        Assert.Equal({"Solver Iterations: 0"}, Answered(AddressOf Game.MenuAbort.PerformClick))
         Game.MenuLevel13.PerformClick()
         Game.MenuSolveRAnyV.PerformClick()
-        Threading.Thread.Sleep(200)
+        Dim First As Threading.Thread = PrivateField(Game, "Thready")
+        Game.MenuSolveRAnyV.PerformClick()
+        Assert.True(First.Join(5000))
+        Pump(200)
         Assert.Matches("^Solver Iterations: \d+$", Answered(AddressOf Game.MenuAbort.PerformClick).Single())
         Dim After As String = Shown(Game)
-        Threading.Thread.Sleep(200)
+        Pump(200)
         Assert.Equal(After, Shown(Game))
         Assert.All(Cells(Game).Cast(Of Form1.Sudokin), Sub(Cell) Assert.True(Cell.Enabled))
     End Sub
