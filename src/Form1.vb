@@ -2,7 +2,7 @@ Imports System.Threading
 
 Public Class Form1
 
-    Private Thready As Thread
+    Private SolverThread As Thread
     Private Iterations As Integer
     ''' <summary>
     ''' A TextBox that carries its solution digit in Value. Text holds what is shown or typed.
@@ -90,7 +90,7 @@ Public Class Form1
     Private Sub Form1_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         ' A new Thread is a foreground thread by default, so a running solver would keep the
         ' process alive after the form is gone.
-        If Not Thready Is Nothing Then Thready.Abort()
+        If Not SolverThread Is Nothing Then SolverThread.Abort()
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -1184,15 +1184,15 @@ Outside:
     Private Sub MenuRandomAnyValues_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuSolveRAnyV.Click
 
         ' The solver runs off the UI thread so the form keeps responding. A new solver aborts the
-        ' one before it, so Thready holds the only one that runs, and Abort and Dispose reach it.
-        If Not Thready Is Nothing Then Thready.Abort()
-        Thready = New Threading.Thread(AddressOf RandomAnyValuesAlgorithm)
-        Thready.Start()
+        ' one before it, so SolverThread holds the only one that runs, and Abort and Dispose reach it.
+        If Not SolverThread Is Nothing Then SolverThread.Abort()
+        SolverThread = New Threading.Thread(AddressOf RandomAnyValuesAlgorithm)
+        SolverThread.Start()
     End Sub
 
     Private Sub MenuAbort_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuAbort.Click
         'on solver procedures abort...
-        If Not Thready Is Nothing Then Thready.Abort()
+        If Not SolverThread Is Nothing Then SolverThread.Abort()
         EnableAllCells()
         MsgBox("Solver Iterations: " & Iterations)
 
@@ -1200,15 +1200,15 @@ Outside:
 
     Private Sub MenuSolverRAVB3x3SiRO_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuSolverRAVB3x3SiRO.Click
 
-        If Not Thready Is Nothing Then Thready.Abort()
-        Thready = New Threading.Thread(AddressOf RAVB3x3SiROAlgorithm)
-        Thready.Start()
+        If Not SolverThread Is Nothing Then SolverThread.Abort()
+        SolverThread = New Threading.Thread(AddressOf RAVB3x3SiROAlgorithm)
+        SolverThread.Start()
     End Sub
     Private Sub MenuSolverRAVB3x3SiSO_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuSolverRAVB3x3SiSO.Click
 
-        If Not Thready Is Nothing Then Thready.Abort()
-        Thready = New Threading.Thread(AddressOf RAVB3x3SiSOAlgorithm)
-        Thready.Start()
+        If Not SolverThread Is Nothing Then SolverThread.Abort()
+        SolverThread = New Threading.Thread(AddressOf RAVB3x3SiSOAlgorithm)
+        SolverThread.Start()
     End Sub
 
 End Class

@@ -267,7 +267,7 @@ Public Class JobTests
         Assert.Equal({"Solver Iterations: 0"}, Answered(AddressOf Game.MenuAbort.PerformClick))
         Game.MenuLevel13.PerformClick()
         Game.MenuSolveRAnyV.PerformClick()
-        Dim First As Threading.Thread = PrivateField(Game, "Thready")
+        Dim First As Threading.Thread = PrivateField(Game, "SolverThread")
         Game.MenuSolveRAnyV.PerformClick()
         Assert.True(First.Join(5000))
         Pump(200)
