@@ -23,7 +23,7 @@ Public Class Form1
     Private Memory(9, 3, 3) As String
     Private FileName As String = ""
     Private GameLevel As Integer = 1
-    Private Seconds As Integer
+    Private Ticks As Integer
     Private ToolTip1Counter As Integer = 0
     ''' <summary>
     ''' The tick count is reduced modulo Int32.MaxValue so it fits the Integer seed that Random
@@ -439,7 +439,7 @@ Public Class Form1
         ' blanked cells stay writeable.
         SetReadOnlyCells()
         Timer.Enabled = True
-        Seconds = 0
+        Ticks = 0
         MenuPause.Text = "Pause"
 
     End Sub
@@ -569,7 +569,7 @@ Public Class Form1
             BoardBox.Text &= ControlChars.NewLine
         Next
 
-        BoardBox.Text &= Seconds.ToString
+        BoardBox.Text &= Ticks.ToString
         If MenuPause.Text = "Resume" Then HideAllText()
 
     End Sub
@@ -657,7 +657,7 @@ Public Class Form1
 
             Timer.Enabled = True
             ' Everything after the ninth row is the tick counter.
-            Seconds = CInt(BoardText.Substring(Index))
+            Ticks = CInt(BoardText.Substring(Index))
             MenuPause.Text = "Pause"
         Else
             'user cancelled
@@ -745,19 +745,19 @@ Public Class Form1
     Private Sub Timer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer.Tick
         'increase time and show it.
 
-        Dim Hours, Minutes, TenthSeconds As String
+        Dim Minutes, Seconds, TenthSeconds As String
 
-        Seconds += 1
+        Ticks += 1
 
         ' The counter counts timer ticks. Example: a count of 754 shows "01:15:4".
-        Hours = CStr(Seconds \ 10 \ 60)
-        Minutes = CStr((Seconds \ 10) Mod 60)
-        TenthSeconds = CStr(Seconds Mod 10)
+        Minutes = CStr(Ticks \ 10 \ 60)
+        Seconds = CStr((Ticks \ 10) Mod 60)
+        TenthSeconds = CStr(Ticks Mod 10)
 
-        If Hours.Length = 1 Then Hours = "0" & Hours
         If Minutes.Length = 1 Then Minutes = "0" & Minutes
+        If Seconds.Length = 1 Then Seconds = "0" & Seconds
 
-        StatusBar.Text = "Time >> " & Hours.ToString & ":" & Minutes.ToString & ":" & TenthSeconds.ToString
+        StatusBar.Text = "Time >> " & Minutes & ":" & Seconds & ":" & TenthSeconds
 
     End Sub
 
@@ -896,7 +896,7 @@ Public Class Form1
     End Sub
 
     Private Sub MenuResetTimer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuResetTimer.Click
-        Seconds = 0
+        Ticks = 0
     End Sub
 
     Private Sub MenuExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuExport.Click
