@@ -115,36 +115,36 @@ Public Class Form1
 
     Private Sub SwapCells(ByRef X As Sudokin, ByRef Y As Sudokin)
 
-        Dim swp As String = X.Text
+        Dim SwapText As String = X.Text
         X.Text = Y.Text
-        Y.Text = swp
+        Y.Text = SwapText
 
     End Sub
 
     ''' <summary>
     ''' Text and Value are swapped together so the display stays in step with the solution. This
-    ''' needs each of X and Y to appear in Value somewhere in square S; otherwise swp1 or swp2 stays
-    ''' Nothing.
+    ''' needs each of X and Y to appear in Value somewhere in square S; otherwise CellX or CellY
+    ''' stays Nothing.
     ''' </summary>
     Private Sub SwapValuesInSquare(ByVal X As String, ByVal Y As String, ByVal S As Integer)
-        Dim swp As String
-        Dim swppy As Integer
-        Dim swp1 As Sudokin
-        Dim swp2 As Sudokin
+        Dim SwapText As String
+        Dim SwapValue As Integer
+        Dim CellX As Sudokin
+        Dim CellY As Sudokin
 
         For Row As Integer = 0 To 2
             For Column As Integer = 0 To 2
-                If Square(S, Row, Column).Value = X Then swp1 = Square(S, Row, Column)
-                If Square(S, Row, Column).Value = Y Then swp2 = Square(S, Row, Column)
+                If Square(S, Row, Column).Value = X Then CellX = Square(S, Row, Column)
+                If Square(S, Row, Column).Value = Y Then CellY = Square(S, Row, Column)
             Next
         Next
 
-        swp = swp1.Text
-        swp1.Text = swp2.Text
-        swp2.Text = swp
-        swppy = swp1.Value
-        swp1.Value = swp2.Value
-        swp2.Value = swppy
+        SwapText = CellX.Text
+        CellX.Text = CellY.Text
+        CellY.Text = SwapText
+        SwapValue = CellX.Value
+        CellX.Value = CellY.Value
+        CellY.Value = SwapValue
 
     End Sub
 
