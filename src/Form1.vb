@@ -993,7 +993,7 @@ Public Class Form1
         ' directly. It writes to them, and shows its message, through Invoke on the UI thread.
         CheckForIllegalCrossThreadCalls = False
 
-        Invoke(New MethodInvoker(AddressOf DisEnableAllCells))
+        Invoke(New MethodInvoker(AddressOf DisableAllCells))
         Dim RandomNumber As Random = New Random
         Iterations = 0
 
@@ -1027,7 +1027,7 @@ Public Class Form1
 
         CheckForIllegalCrossThreadCalls = False
 
-        Invoke(New MethodInvoker(AddressOf DisEnableAllCells))
+        Invoke(New MethodInvoker(AddressOf DisableAllCells))
         Iterations = 0
         Dim RandomNumber As Random = New Random()
 
@@ -1101,7 +1101,7 @@ Outside:
         Dim C As Integer
 
         CheckForIllegalCrossThreadCalls = False
-        Invoke(New MethodInvoker(AddressOf DisEnableAllCells))
+        Invoke(New MethodInvoker(AddressOf DisableAllCells))
         Iterations = 0
         Dim randomNumber As Random = New Random()
 
@@ -1159,7 +1159,7 @@ Outside:
     ''' <summary>
     ''' Only Enabled changes, so the split between clues and writeable cells survives a solver run.
     ''' </summary>
-    Public Sub DisEnableAllCells()
+    Public Sub DisableAllCells()
         'disable all cells with out changing readonly cells.
         For S As Integer = 0 To 8
             For Row As Integer = 0 To 2
