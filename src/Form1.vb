@@ -787,10 +787,8 @@ Public Class Form1
 
     Public Function FreeValuesInRow(ByVal Row As Integer, ByVal FreeValues As String) As String
 
-        Dim C As Integer
         Dim N As Integer = 1
         For N = 1 To 9
-            C = 0
             For col As Integer = 0 To 8
                 If Cell(Row, col).Text = N.ToString Then
                     ' Each entry in FreeValues is three characters, a digit and ", ", so
@@ -806,11 +804,9 @@ Public Class Form1
 
     Public Function FreeValuesInCol(ByVal Col As Integer, ByVal FreeValues As String) As String
 
-        Dim R As Integer
         Dim N As Integer = 1
 
         For N = 1 To 9
-            R = 0
             For Row As Integer = 0 To 8
                 If Cell(Row, Col).Text = N.ToString Then
                     If Not FreeValues.IndexOf(N.ToString) < 0 Then FreeValues = FreeValues.Remove(FreeValues.IndexOf(N.ToString), 3)
@@ -823,10 +819,8 @@ Public Class Form1
 
     Public Function FreeValuesInSquare(ByVal S As Integer, ByVal FreeValues As String) As String
 
-        Dim R As Integer = 0
         Dim N As Integer = 1
         For N = 1 To 9
-            R = 0
             For Row As Integer = 0 To 2
                 For Column As Integer = 0 To 2
                     If Square(S, Row, Column).Text = N.ToString Then
