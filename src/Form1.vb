@@ -997,7 +997,7 @@ Public Class Form1
             For S As Integer = 0 To 8
                 For Row As Integer = 0 To 2
                     For Column As Integer = 0 To 2
-                        'see if the cell is writeable and write none session
+                        'see if the cell is writeable
                         If Not Square(S, Row, Column).ReadOnly Then _
                             Invoke(New Action(Of Sudokin, Integer)(Sub(Target, Digit) Target.Text = Digit), Square(S, Row, Column), RandomNumber.Next(1, 10))
                         Iterations += 1
