@@ -655,7 +655,6 @@ Public Class Form1
                 Next
             Next
 
-            Timer.Enabled = True
             ' Everything after the ninth row is the tick counter.
             Ticks = CInt(BoardText.Substring(Index))
             MenuPause.Text = "Pause"
